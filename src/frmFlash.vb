@@ -1,0 +1,3 @@
+Public Class frmFlash
+
+End Class
