@@ -17,6 +17,7 @@ Public Class Form1
     ''' longer alive.
     ''' </summary>
     Private threadList As New List(Of Thread)
+    Private loaded As Boolean
 
     ''' <summary>
     ''' Writes the powercfg battery report to temp.h in the startup folder. If an old report cannot
@@ -105,6 +106,9 @@ Public Class Form1
     ''' LoadDataAndShowForm finishes.
     ''' </summary>
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' Mono raises Load again each time it recreates the handle, as a ShowInTaskbar change does.
+        If loaded Then Exit Sub
+        loaded = True
         Me.Visible = False ' Sembunyikan form sampai data selesai di-load
 
         ' Set default icon, title, dan opacity
