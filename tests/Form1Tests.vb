@@ -181,6 +181,7 @@ Public Class Form1Tests
                 Start()
                 form.SetOnTopToolStripMenuItem.PerformClick()
                 Assert.True(form.TopMost)
+                Settings.Reload()
                 Assert.Equal("Yes", Settings.ontop)
                 Assert.Equal("Set on top Enabled", form.lbstatus.Text)
                 form.SetOnTopToolStripMenuItem.PerformClick()
