@@ -143,9 +143,8 @@ Public Class Hardware
     Private Shared Function Text(instance As ManagementObject, propertyName As String) As String
         If instance Is Nothing Then Return Nothing
         Try
-            Dim value As Object = instance(propertyName)
-            If value Is Nothing OrElse value.ToString().Trim() = "" Then Return Nothing
-            Return value.ToString().Trim()
+            Dim value As String = Convert.ToString(instance(propertyName)).Trim()
+            Return If(value = "", Nothing, value)
         Catch ex As Exception
             Return Nothing
         End Try
