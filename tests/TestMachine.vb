@@ -11,17 +11,16 @@ Friend Module TestMachine
     Private ReadOnly repository As String = Path.Combine(Path.GetTempPath(), "hardmon-tests.ini")
 
     ''' <summary>
-    ''' Writes the sample laptop, changed by edit, as the repository; returns its text.
+    ''' Writes the sample laptop, changed by edit, as the repository.
     ''' </summary>
-    Function UseRepository(Optional edit As Func(Of String, String) = Nothing) As String
+    Sub UseRepository(Optional edit As Func(Of String, String) = Nothing)
         CultureInfo.DefaultThreadCurrentCulture = CultureInfo.InvariantCulture
         Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
         Dim text As String = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "wmi-repository.ini"))
         If edit IsNot Nothing Then text = edit(text)
         File.WriteAllText(repository, text)
         Environment.SetEnvironmentVariable("WMI_REPOSITORY", repository)
-        Return text
-    End Function
+    End Sub
 
     Sub EditRepository(edit As Func(Of String, String))
         File.WriteAllText(repository, edit(File.ReadAllText(repository)))
