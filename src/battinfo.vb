@@ -153,11 +153,11 @@ Module battinfo
                         ' Charging wins if both flags are set. The inactive rate becomes a bare
                         ' "-", not a labelled line.
                         If isCharging Then
-                            BatteryChargeRate = FormatLabelValue("Charge Rate", chargeRateMwh & " mWh")
+                            BatteryChargeRate = FormatLabelValue("Charge Rate", chargeRateMwh & " mW")
                             BatteryDischargeRate = "-"
                         ElseIf isDischarging Then
                             BatteryChargeRate = "-"
-                            BatteryDischargeRate = FormatLabelValue("Drop Rate", dischargeRateMwh & " mWh")
+                            BatteryDischargeRate = FormatLabelValue("Drop Rate", dischargeRateMwh & " mW")
                         Else
                             BatteryChargeRate = FormatLabelValue("Charge Rate", "-")
                             BatteryDischargeRate = FormatLabelValue("Drop Rate", "-")
@@ -206,7 +206,7 @@ Module battinfo
     Private Function ConvertToCapacityString(mwValue As Integer, voltage As Integer) As String
         If voltage <= 0 Then voltage = 11000 ' Default to 11V if not available
         Dim mahValue As Integer = CInt(mwValue * 1000.0 / voltage)
-        Return FormatNumber(mwValue / 1000, 3) & " mWh (" & mahValue & " mAh)"
+        Return FormatNumber(mwValue / 1000, 3) & " Wh (" & mahValue & " mAh)"
     End Function
 
 End Module

@@ -120,14 +120,14 @@ Public Class btInfo
                         If bpower("Discharging") IsNot Nothing Then discharging = Convert.ToBoolean(bpower("Discharging"))
                         If bpower("Voltage") IsNot Nothing Then Integer.TryParse(bpower("Voltage").ToString(), voltage)
 
-                        ' Afiseaza ratele de incarcare/descarcare in mAh
+                        ' Afiseaza ratele de incarcare/descarcare in W si mA
                         Me.Invoke(New MethodInvoker(Sub()
                                                         If charging Then
-                                                            lbchargingrate.Text = ConvertToCapacityString(chRate, voltage)
+                                                            lbchargingrate.Text = ConvertToCapacityString(chRate, voltage, True)
                                                             lbdischargingrate.Text = "-"
                                                         ElseIf discharging Then
                                                             lbchargingrate.Text = "-"
-                                                            lbdischargingrate.Text = ConvertToCapacityString(dischRate, voltage)
+                                                            lbdischargingrate.Text = ConvertToCapacityString(dischRate, voltage, True)
                                                         Else
                                                             lbchargingrate.Text = "-"
                                                             lbdischargingrate.Text = "-"
@@ -260,7 +260,7 @@ Public Class btInfo
                                                 End If
 
                                                 ' Report capacities are passed as mWh at a fixed
-                                                ' 11000 mV. For example, 45020 gives "45.020 mWh
+                                                ' 11000 mV. For example, 45020 gives "45.020 Wh
                                                 ' (4093 mAh)".
                                                 lbdesigncapacity.Text = If(designValue > 0, ConvertToCapacityString(designValue, 11000), "N/A")
                                                 lbfullcharge.Text = If(fullValue > 0, ConvertToCapacityString(fullValue, 11000), "N/A")
@@ -355,22 +355,23 @@ Public Class btInfo
     End Sub
 
     ''' <summary>
-    ''' Divides by 1000 and keeps three decimals. For example, 12500 gives "12.500 mW" in the
+    ''' Divides by 1000 and keeps three decimals. For example, 12500 gives "12.500 W" in the
     ''' current culture.
     ''' </summary>
     Private Function FormatPower(mwValue As Integer) As String
         ' Formateaza puterea in mW
-        Return FormatNumber(mwValue / 1000, 3) & " mW"
+        Return FormatNumber(mwValue / 1000, 3) & " W"
     End Function
 
-    Private Function ConvertToCapacityString(mwValue As Integer, voltage As Integer) As String
+    Private Function ConvertToCapacityString(mwValue As Integer, voltage As Integer, Optional isRate As Boolean = False) As String
         ' Presupunem ca ratele sunt in mW; conversia foloseste tensiunea bateriei (implicit 11V)
         If voltage <= 0 Then voltage = 11000
         ' Treats the rate as mW and the voltage as mV. For example, 15000 at 11000 mV gives 15000
-        ' * 1000 / 11000 = 1363.6, rounded by CInt to 1364. The result is "15.000 mWh (1364 mAh)",
-        ' with separators following the current culture.
+        ' * 1000 / 11000 = 1363.6, rounded by CInt to 1364. A rate gives "15.000 W (1364 mA)", a
+        ' capacity in mWh "15.000 Wh (1364 mAh)", with separators following the current culture.
         Dim mahValue As Integer = CInt((mwValue * 1000.0) / voltage)
-        Return FormatNumber(mwValue / 1000, 3) & " mWh (" & mahValue & " mAh)"
+        Dim hours As String = If(isRate, "", "h")
+        Return FormatNumber(mwValue / 1000, 3) & " W" & hours & " (" & mahValue & " mA" & hours & ")"
     End Function
 
     Private Sub Label3_Click(sender As Object, e As EventArgs) Handles lbpercent.Click
