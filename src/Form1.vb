@@ -376,10 +376,10 @@ Public Class Form1
                                     sensorNodeToAdd.Icon = GetSensorIcon(sensor.SensorName)
                                     ' The key format must match the one built in
                                     ' UpdateSensorValuesThread exactly, or the node never receives
-                                    ' updates. Example: "PC\Board\CPU\Clocks\Core 1". The indexer
-                                    ' overwrites, so when two sensors share a path, only the last
-                                    ' one built keeps updating.
-                                    nodeIndex(sensorPath) = sensorNodeToAdd
+                                    ' updates. Example: "PC\Board\CPU\Clocks\Core 1". When two
+                                    ' sensors share a path, the first one built keeps updating, as
+                                    ' the update keeps the first sensor's values.
+                                    If Not nodeIndex.ContainsKey(sensorPath) Then nodeIndex(sensorPath) = sensorNodeToAdd
 
                                     ' Tambahkan node sensor ke dalam kategori
                                     categoryNode.Nodes.Add(sensorNodeToAdd)

@@ -128,6 +128,19 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub Timer_UpdatesEachOfTwoSameNamedDevicesWithItsOwnReadings()
+        Run(Sub()
+                Const Disk As String = "Generic NVMe SSD 512GB"
+                UseRepository(Function(t) t & "[root\cimv2:Win32_DiskDrive]" & vbLf & "Model=" & Disk & vbLf & "Size=256060514304" & vbLf)
+                Start()
+                Dim capacities = Devices().Where(Function(d) d.Name = Disk).Select(Function(d) DirectCast(d.Nodes(0).Nodes(0), SensorNode)).ToList()
+                EditRepository(Function(t) t.Replace("Size=512105932800", "Size=1024209543168"))
+                WaitFor(Function() capacities(0).Value = "1024.2 GB")
+                Assert.Equal("256.1 GB", capacities(1).Value)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SaveTreeToText_WritesTheTreeIndentedWithValuesAndMax()
         Run(Sub()
                 UseRepository()
