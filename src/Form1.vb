@@ -175,12 +175,12 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' The node's Tag holds its SensorNode. A tag of another type throws InvalidCastException. Only
-    ''' category rows get an icon, even when a sensor has Icon set.
+    ''' The node's Tag holds its SensorNode. A tag of another type throws InvalidCastException. Each
+    ''' row shows the Icon that BuildInitialTree set for it.
     ''' </summary>
     Private Sub IconControl_ValueNeeded(sender As Object, e As NodeControlValueEventArgs)
         Dim node As SensorNode = DirectCast(e.Node.Tag, SensorNode)
-        If node Is Nothing OrElse Not node.IsCategory Then
+        If node Is Nothing Then
             e.Value = Nothing
             Return
         End If
