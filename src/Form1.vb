@@ -13,8 +13,8 @@ Public Class Form1
     ''' </summary>
     Dim nodeIndex As New Dictionary(Of String, SensorNode)()
     ''' <summary>
-    ''' Every worker thread started is added here and never removed. FormClosing skips the ones no
-    ''' longer alive.
+    ''' Every worker thread started is added here. Finished ones are dropped when the timer adds a
+    ''' new one, and FormClosing skips the ones no longer alive.
     ''' </summary>
     Private threadList As New List(Of Thread)
     Private loaded As Boolean
@@ -486,6 +486,7 @@ Public Class Form1
         updateTimer.Stop() ' Pastikan timer dihentikan untuk menghindari overlap
         Dim updateThread As New Thread(AddressOf UpdateSensorValuesThread)
         updateThread.IsBackground = True
+        threadList.RemoveAll(Function(t) Not t.IsAlive)
         threadList.Add(updateThread) ' Tambahkan thread ke daftar
         updateThread.Start() ' Mulai update delegate
     End Sub
