@@ -51,10 +51,11 @@ Public Class Form1
 
         ' Jalankan proses powercfg untuk membuat laporan baterai
         Try
-            Dim proc As Process = Process.Start(startInfo)
+            Using proc As Process = Process.Start(startInfo)
 
-            ' Blocks the UI thread until powercfg exits. The form is still hidden at this point.
-            proc.WaitForExit() ' Tunggu hingga proses selesai
+                ' Blocks the UI thread until powercfg exits. The form is still hidden at this point.
+                proc.WaitForExit() ' Tunggu hingga proses selesai
+            End Using
 
             ' Periksa apakah file berhasil dibuat
             If File.Exists(reportPath) Then

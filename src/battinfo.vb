@@ -60,8 +60,9 @@ Module battinfo
                 processInfo.UseShellExecute = False
                 processInfo.WindowStyle = ProcessWindowStyle.Hidden
                 processInfo.RedirectStandardOutput = False
-                Dim proc As Process = Process.Start(processInfo)
-                proc.WaitForExit()
+                Using proc As Process = Process.Start(processInfo)
+                    proc.WaitForExit()
+                End Using
                 System.Threading.Thread.Sleep(1000)
             End If
 

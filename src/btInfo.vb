@@ -207,8 +207,9 @@ Public Class btInfo
                 ' sight.
                 powerProcessInfo.UseShellExecute = True
                 powerProcessInfo.WindowStyle = ProcessWindowStyle.Hidden
-                Dim powerReportProcess As Process = Process.Start(powerProcessInfo)
-                powerReportProcess.WaitForExit()
+                Using powerReportProcess As Process = Process.Start(powerProcessInfo)
+                    powerReportProcess.WaitForExit()
+                End Using
                 System.Threading.Thread.Sleep(1000)
             End If
 
