@@ -19,10 +19,10 @@ Module battinfo
     Private running As Boolean = False
 
     Public Sub StartMonitoring()
-        ' Only one monitor thread runs at a time. A call while the thread is still alive does
-        ' nothing.
+        ' Only one monitor thread runs at a time. A call while the thread is still alive, even one
+        ' that StopMonitoring asked to end, keeps that thread running.
+        running = True
         If monitorThread Is Nothing OrElse Not monitorThread.IsAlive Then
-            running = True
             monitorThread = New Thread(AddressOf BatteryMonitortree)
             ' A background thread does not keep the process alive after the forms close.
             monitorThread.IsBackground = True
@@ -35,10 +35,9 @@ Module battinfo
         ' sleep plus one pass to notice it.
         running = False
         If monitorThread IsNot Nothing AndAlso monitorThread.IsAlive Then
-            ' The wait is capped at one second. The reference is cleared even if the thread has
-            ' not ended by then.
-            monitorThread.Join(1000)
-            monitorThread = Nothing
+            ' The wait is capped at one second. The reference is kept while the thread has not
+            ' ended, so that StartMonitoring does not start a second one beside it.
+            If monitorThread.Join(1000) Then monitorThread = Nothing
         End If
     End Sub
 
