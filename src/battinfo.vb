@@ -125,44 +125,49 @@ Module battinfo
     Private Sub BatteryMonitortree()
         While running
             Try
-                Dim searcherPercentOnly As New ManagementObjectSearcher("SELECT * FROM Win32_Battery")
                 Dim batteryFound As Boolean = False
-                ' With several batteries, the last one listed sets the shared fields.
-                For Each obj As ManagementObject In searcherPercentOnly.Get
-                    batteryFound = True
-                    ' A missing property makes this throw, and the outer catch then blanks the
-                    ' percent and power lines.
-                    Dim persenPercent As Integer = Integer.Parse(obj("EstimatedChargeRemaining").ToString())
-                    Dim batteryStatus As String = GetBatteryStatusText(obj("BatteryStatus").ToString())
-                    BatteryPersen = FormatLabelValue("Indicator", persenPercent.ToString() & "%")
-                    BatteryPower = FormatLabelValue("Power", batteryStatus)
-                Next
+                Using searcherPercentOnly As New ManagementObjectSearcher("SELECT * FROM Win32_Battery"), resultsPercentOnly As ManagementObjectCollection = searcherPercentOnly.Get
+                    ' With several batteries, the last one listed sets the shared fields.
+                    For Each obj As ManagementObject In resultsPercentOnly
+                        Using obj
+                            batteryFound = True
+                            ' A missing property makes this throw, and the outer catch then blanks the
+                            ' percent and power lines.
+                            Dim persenPercent As Integer = Integer.Parse(obj("EstimatedChargeRemaining").ToString())
+                            Dim batteryStatus As String = GetBatteryStatusText(obj("BatteryStatus").ToString())
+                            BatteryPersen = FormatLabelValue("Indicator", persenPercent.ToString() & "%")
+                            BatteryPower = FormatLabelValue("Power", batteryStatus)
+                        End Using
+                    Next
+                End Using
 
                 ' This inner try keeps a ROOT\WMI failure from clearing the percent and power
                 ' lines.
                 Try
-                    Dim searcher As New ManagementObjectSearcher("ROOT\WMI", "SELECT * FROM BatteryStatus")
+                    Using searcher As New ManagementObjectSearcher("ROOT\WMI", "SELECT * FROM BatteryStatus"), results As ManagementObjectCollection = searcher.Get
+                        For Each obj As ManagementObject In results
+                            Using obj
+                                Dim chargeRateMwh As Integer = If(obj("ChargeRate") IsNot Nothing, Convert.ToInt32(obj("ChargeRate")), 0)
+                                Dim dischargeRateMwh As Integer = If(obj("DischargeRate") IsNot Nothing, Convert.ToInt32(obj("DischargeRate")), 0)
+                                Dim isCharging As Boolean = If(obj("Charging") IsNot Nothing, Convert.ToBoolean(obj("Charging")), False)
+                                Dim isDischarging As Boolean = If(obj("Discharging") IsNot Nothing, Convert.ToBoolean(obj("Discharging")), False)
+                                Dim VoltageOut As Integer = If(obj("Voltage") IsNot Nothing, Convert.ToInt32(obj("Voltage")), 11000)
 
-                    For Each obj As ManagementObject In searcher.Get
-                        Dim chargeRateMwh As Integer = If(obj("ChargeRate") IsNot Nothing, Convert.ToInt32(obj("ChargeRate")), 0)
-                        Dim dischargeRateMwh As Integer = If(obj("DischargeRate") IsNot Nothing, Convert.ToInt32(obj("DischargeRate")), 0)
-                        Dim isCharging As Boolean = If(obj("Charging") IsNot Nothing, Convert.ToBoolean(obj("Charging")), False)
-                        Dim isDischarging As Boolean = If(obj("Discharging") IsNot Nothing, Convert.ToBoolean(obj("Discharging")), False)
-                        Dim VoltageOut As Integer = If(obj("Voltage") IsNot Nothing, Convert.ToInt32(obj("Voltage")), 11000)
-
-                        ' Charging wins if both flags are set. The inactive rate becomes a bare
-                        ' "-", not a labelled line.
-                        If isCharging Then
-                            BatteryChargeRate = FormatLabelValue("Charge Rate", chargeRateMwh & " mW")
-                            BatteryDischargeRate = "-"
-                        ElseIf isDischarging Then
-                            BatteryChargeRate = "-"
-                            BatteryDischargeRate = FormatLabelValue("Drop Rate", dischargeRateMwh & " mW")
-                        Else
-                            BatteryChargeRate = FormatLabelValue("Charge Rate", "-")
-                            BatteryDischargeRate = FormatLabelValue("Drop Rate", "-")
-                        End If
-                    Next
+                                ' Charging wins if both flags are set. The inactive rate becomes a bare
+                                ' "-", not a labelled line.
+                                If isCharging Then
+                                    BatteryChargeRate = FormatLabelValue("Charge Rate", chargeRateMwh & " mW")
+                                    BatteryDischargeRate = "-"
+                                ElseIf isDischarging Then
+                                    BatteryChargeRate = "-"
+                                    BatteryDischargeRate = FormatLabelValue("Drop Rate", dischargeRateMwh & " mW")
+                                Else
+                                    BatteryChargeRate = FormatLabelValue("Charge Rate", "-")
+                                    BatteryDischargeRate = FormatLabelValue("Drop Rate", "-")
+                                End If
+                            End Using
+                        Next
+                    End Using
                 Catch
                     BatteryChargeRate = FormatLabelValue("Charge Rate", "-")
                     BatteryDischargeRate = FormatLabelValue("Drop Rate", "-")

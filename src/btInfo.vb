@@ -68,72 +68,78 @@ Public Class btInfo
     Private Sub BatteryMonitor()
         Do
             Try
-                Dim baterie As New ManagementObjectSearcher("SELECT * FROM Win32_Battery")
                 Dim baterieGasita As Boolean = False
+                Using baterie As New ManagementObjectSearcher("SELECT * FROM Win32_Battery"), baterii As ManagementObjectCollection = baterie.Get
 
-                For Each baterie_info As ManagementObject In baterie.Get
-                    baterieGasita = True
-                    ' A missing or non-numeric charge value throws here and falls to the outer
-                    ' Catch, which switches the window to the warning state.
-                    Dim nrp As Integer = Integer.Parse(baterie_info("EstimatedChargeRemaining").ToString)
-                    Dim statusbaterie As String = GetBatteryStatusText(baterie_info("BatteryStatus").ToString)
+                    For Each baterie_info As ManagementObject In baterii
+                        Using baterie_info
+                            baterieGasita = True
+                            ' A missing or non-numeric charge value throws here and falls to the outer
+                            ' Catch, which switches the window to the warning state.
+                            Dim nrp As Integer = Integer.Parse(baterie_info("EstimatedChargeRemaining").ToString)
+                            Dim statusbaterie As String = GetBatteryStatusText(baterie_info("BatteryStatus").ToString)
 
-                    ' Afiseaza procentul si statusul bateriei via Invoke
-                    Me.Invoke(New MethodInvoker(Sub()
-                                                    lbpercent.Text = nrp.ToString() & "%"
-                                                    lbpower.Text = statusbaterie
-                                                    UpdateBatteryIndicators(nrp)
-                                                    ' Adauga o noua valoare in istoric si mentine dimensiunea
-                                                    batteryHistory.Add(nrp)
-                                                    ' One sample is drawn per pixel column, so the 318
-                                                    ' cap keeps the line inside PictureBox1's width. The
-                                                    ' list is only touched inside Invoke, on the UI
-                                                    ' thread that also paints it.
-                                                    If batteryHistory.Count > maxHistoryCount Then batteryHistory.RemoveAt(0)
-                                                    ' Advances 2 px per sample and wraps at 40, which
-                                                    ' equals bigStep in PictureBox1_Paint, so the
-                                                    ' vertical grid repeats every 20 samples. If bigStep
-                                                    ' changes, this modulus must change with it.
-                                                    gridOffset = (gridOffset + 2) Mod 40
-                                                    PictureBox1.Invalidate()
-                                                    ' Resetare status afisaj daca totul e OK
-                                                    PictureBox2.Image = My.Resources.icons8_check_24
-                                                    Label1.Text = "Battery status: normal"
-                                                End Sub))
-                Next
+                            ' Afiseaza procentul si statusul bateriei via Invoke
+                            Me.Invoke(New MethodInvoker(Sub()
+                                                            lbpercent.Text = nrp.ToString() & "%"
+                                                            lbpower.Text = statusbaterie
+                                                            UpdateBatteryIndicators(nrp)
+                                                            ' Adauga o noua valoare in istoric si mentine dimensiunea
+                                                            batteryHistory.Add(nrp)
+                                                            ' One sample is drawn per pixel column, so the 318
+                                                            ' cap keeps the line inside PictureBox1's width. The
+                                                            ' list is only touched inside Invoke, on the UI
+                                                            ' thread that also paints it.
+                                                            If batteryHistory.Count > maxHistoryCount Then batteryHistory.RemoveAt(0)
+                                                            ' Advances 2 px per sample and wraps at 40, which
+                                                            ' equals bigStep in PictureBox1_Paint, so the
+                                                            ' vertical grid repeats every 20 samples. If bigStep
+                                                            ' changes, this modulus must change with it.
+                                                            gridOffset = (gridOffset + 2) Mod 40
+                                                            PictureBox1.Invalidate()
+                                                            ' Resetare status afisaj daca totul e OK
+                                                            PictureBox2.Image = My.Resources.icons8_check_24
+                                                            Label1.Text = "Battery status: normal"
+                                                        End Sub))
+                        End Using
+                    Next
+                End Using
 
                 ' Kept in its own Try so that a failing rate query only resets the two rate
                 ' labels. It does not mark the battery as missing.
                 Try
-                    Dim power As New ManagementObjectSearcher("ROOT\WMI", "SELECT * FROM BatteryStatus")
-                    For Each bpower As ManagementObject In power.Get
-                        Dim chRate As Integer = 0
-                        Dim dischRate As Integer = 0
-                        Dim charging As Boolean = False
-                        Dim discharging As Boolean = False
-                        ' Used only when ROOT\WMI BatteryStatus has no Voltage. A value that fails
-                        ' to parse becomes 0, and ConvertToCapacityString maps that back to 11000.
-                        Dim voltage As Integer = 11000 ' Valoare default 11V in mV (11.000) 
-                        If bpower("ChargeRate") IsNot Nothing Then chRate = Convert.ToInt32(bpower("ChargeRate"))
-                        If bpower("DischargeRate") IsNot Nothing Then dischRate = Convert.ToInt32(bpower("DischargeRate"))
-                        If bpower("Charging") IsNot Nothing Then charging = Convert.ToBoolean(bpower("Charging"))
-                        If bpower("Discharging") IsNot Nothing Then discharging = Convert.ToBoolean(bpower("Discharging"))
-                        If bpower("Voltage") IsNot Nothing Then Integer.TryParse(bpower("Voltage").ToString(), voltage)
+                    Using power As New ManagementObjectSearcher("ROOT\WMI", "SELECT * FROM BatteryStatus"), puteri As ManagementObjectCollection = power.Get
+                        For Each bpower As ManagementObject In puteri
+                            Using bpower
+                                Dim chRate As Integer = 0
+                                Dim dischRate As Integer = 0
+                                Dim charging As Boolean = False
+                                Dim discharging As Boolean = False
+                                ' Used only when ROOT\WMI BatteryStatus has no Voltage. A value that fails
+                                ' to parse becomes 0, and ConvertToCapacityString maps that back to 11000.
+                                Dim voltage As Integer = 11000 ' Valoare default 11V in mV (11.000) 
+                                If bpower("ChargeRate") IsNot Nothing Then chRate = Convert.ToInt32(bpower("ChargeRate"))
+                                If bpower("DischargeRate") IsNot Nothing Then dischRate = Convert.ToInt32(bpower("DischargeRate"))
+                                If bpower("Charging") IsNot Nothing Then charging = Convert.ToBoolean(bpower("Charging"))
+                                If bpower("Discharging") IsNot Nothing Then discharging = Convert.ToBoolean(bpower("Discharging"))
+                                If bpower("Voltage") IsNot Nothing Then Integer.TryParse(bpower("Voltage").ToString(), voltage)
 
-                        ' Afiseaza ratele de incarcare/descarcare in W si mA
-                        Me.Invoke(New MethodInvoker(Sub()
-                                                        If charging Then
-                                                            lbchargingrate.Text = ConvertToCapacityString(chRate, voltage, True)
-                                                            lbdischargingrate.Text = "-"
-                                                        ElseIf discharging Then
-                                                            lbchargingrate.Text = "-"
-                                                            lbdischargingrate.Text = ConvertToCapacityString(dischRate, voltage, True)
-                                                        Else
-                                                            lbchargingrate.Text = "-"
-                                                            lbdischargingrate.Text = "-"
-                                                        End If
-                                                    End Sub))
-                    Next
+                                ' Afiseaza ratele de incarcare/descarcare in W si mA
+                                Me.Invoke(New MethodInvoker(Sub()
+                                                                If charging Then
+                                                                    lbchargingrate.Text = ConvertToCapacityString(chRate, voltage, True)
+                                                                    lbdischargingrate.Text = "-"
+                                                                ElseIf discharging Then
+                                                                    lbchargingrate.Text = "-"
+                                                                    lbdischargingrate.Text = ConvertToCapacityString(dischRate, voltage, True)
+                                                                Else
+                                                                    lbchargingrate.Text = "-"
+                                                                    lbdischargingrate.Text = "-"
+                                                                End If
+                                                            End Sub))
+                            End Using
+                        Next
+                    End Using
                 Catch ex As Exception
                     Me.Invoke(New MethodInvoker(Sub()
                                                     lbchargingrate.Text = "N/A"

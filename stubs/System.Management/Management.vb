@@ -1,8 +1,10 @@
 ' Stand-in for System.Management (WMI): answers "SELECT * FROM <class>" from a plain-text repository,
-' the file named by WMI_REPOSITORY or else wmi-repository.ini beside this assembly.
+' the file named by WMI_REPOSITORY or else wmi-repository.ini beside this assembly. Its classes are
+' Components, so callers may dispose them; they hold nothing to release.
 
 ''' <summary>Runs a WMI query against the repository file.</summary>
 Public Class ManagementObjectSearcher
+    Inherits ComponentModel.Component
     Private ReadOnly scope As String
     Private ReadOnly query As String
 
@@ -46,6 +48,7 @@ End Class
 
 ''' <summary>The instances a query returned.</summary>
 Public Class ManagementObjectCollection
+    Inherits ComponentModel.Component
     Implements IEnumerable
 
     Friend ReadOnly Items As New List(Of ManagementObject)
@@ -57,6 +60,7 @@ End Class
 
 ''' <summary>One instance; its properties are the repository's text values.</summary>
 Public Class ManagementObject
+    Inherits ComponentModel.Component
     Private ReadOnly props As Dictionary(Of String, String)
 
     Friend Sub New(props As Dictionary(Of String, String))
