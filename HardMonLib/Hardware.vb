@@ -125,9 +125,11 @@ Public Class Hardware
     Private Shared Function Query(scope As String, wmiClass As String) As List(Of ManagementObject)
         Dim found As New List(Of ManagementObject)
         Try
-            For Each instance As ManagementObject In New ManagementObjectSearcher(scope, "SELECT * FROM " & wmiClass).Get()
-                found.Add(instance)
-            Next
+            Using searcher As New ManagementObjectSearcher(scope, "SELECT * FROM " & wmiClass), instances As ManagementObjectCollection = searcher.Get()
+                For Each instance As ManagementObject In instances
+                    found.Add(instance)
+                Next
+            End Using
         Catch ex As Exception
         End Try
         Return found
