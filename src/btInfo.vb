@@ -381,7 +381,7 @@ Public Class btInfo
         Return FormatNumber(mwValue / 1000, 3) & " W" & hours & " (" & mahValue & " mA" & hours & ")"
     End Function
 
-    Private Sub Label3_Click(sender As Object, e As EventArgs) Handles lbpercent.Click
+    Private Sub lbpercent_Click(sender As Object, e As EventArgs) Handles lbpercent.Click
 
     End Sub
 
