@@ -76,16 +76,16 @@ Public Class btInfo
                             baterieGasita = True
                             ' A missing or non-numeric charge value throws here and falls to the outer
                             ' Catch, which switches the window to the warning state.
-                            Dim nrp As Integer = Integer.Parse(baterie_info("EstimatedChargeRemaining").ToString)
+                            Dim chargePercent As Integer = Integer.Parse(baterie_info("EstimatedChargeRemaining").ToString)
                             Dim statusbaterie As String = GetBatteryStatusText(baterie_info("BatteryStatus").ToString)
 
                             ' Afiseaza procentul si statusul bateriei via Invoke
                             Me.Invoke(New MethodInvoker(Sub()
-                                                            lbpercent.Text = nrp.ToString() & "%"
+                                                            lbpercent.Text = chargePercent.ToString() & "%"
                                                             lbpower.Text = statusbaterie
-                                                            UpdateBatteryIndicators(nrp)
+                                                            UpdateBatteryIndicators(chargePercent)
                                                             ' Adauga o noua valoare in istoric si mentine dimensiunea
-                                                            batteryHistory.Add(nrp)
+                                                            batteryHistory.Add(chargePercent)
                                                             ' One sample is drawn per pixel column, so the 318
                                                             ' cap keeps the line inside PictureBox1's width. The
                                                             ' list is only touched inside Invoke, on the UI
