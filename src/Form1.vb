@@ -214,13 +214,13 @@ Public Class Form1
                                  End Sub))
 
         ' Proses untuk memuat data hardware di background
-        Dim nodeToAdd As List(Of SensorNode) = BuildInitialTree() ' Menggunakan fungsi BuildInitialTree()
+        Dim nodesToAdd As List(Of SensorNode) = BuildInitialTree() ' Menggunakan fungsi BuildInitialTree()
 
         ' Model changes and the Forms timer belong to the UI thread, so they are done inside
         ' Invoke.
         Invoke(New MethodInvoker(Sub()
                    ' Membangun ulang pohon setelah data dimuat
-                   For Each node In nodeToAdd
+                   For Each node In nodesToAdd
                        model.Nodes.Add(node) ' Menambahkan node yang telah diproses
                    Next
 
@@ -315,9 +315,9 @@ Public Class Form1
             ' Set icon untuk parentNode (komputer)
             parentNode.Icon = IconChange.icomputer
 
-            For Each hardwareDataChildren In entry.Children
-                If TypeOf hardwareDataChildren Is HardMonLib.Hardware.HardwareNode Then
-                    Dim boardNode As HardMonLib.Hardware.HardwareNode = DirectCast(hardwareDataChildren, HardMonLib.Hardware.HardwareNode)
+            For Each hardwareDataChild In entry.Children
+                If TypeOf hardwareDataChild Is HardMonLib.Hardware.HardwareNode Then
+                    Dim boardNode As HardMonLib.Hardware.HardwareNode = DirectCast(hardwareDataChild, HardMonLib.Hardware.HardwareNode)
                     Dim mbNode As New SensorNode(boardNode.Name)
 
                     ' Set icon untuk mbNode (Motherboard)
@@ -674,11 +674,11 @@ Public Class Form1
 
         ' Reload hardware data
         hardwareMonitor = New Hardware()
-        Dim nodeToAdd As List(Of SensorNode) = BuildInitialTree() ' Tree data yang telah diperbarui
+        Dim nodesToAdd As List(Of SensorNode) = BuildInitialTree() ' Tree data yang telah diperbarui
 
         ' Tambahkan data baru ke model TreeView
-        For i As Integer = 0 To nodeToAdd.Count - 1
-            model.Nodes.Add(nodeToAdd(i))
+        For i As Integer = 0 To nodesToAdd.Count - 1
+            model.Nodes.Add(nodesToAdd(i))
         Next
 
         ' Otomatis meluaskan semua node utama di root hingga tidak menampilkan tanda +
