@@ -692,9 +692,7 @@ Public Class Form1
         ' Mulai kembali timer agar update data berjalan seperti biasa
         updateTimer.Start()
 
-        Dim timeNow As Date = Date.Now
-        Dim nows As String = timeNow.ToString("HH:mm:ss")
-        lbstatus.Text = "Monitoring Data refreshed at " & nows
+        lbstatus.Text = "Monitoring Data refreshed at " & Date.Now.ToString("HH:mm:ss")
     End Sub
 
     Private Sub RefreshToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RefreshToolStripMenuItem.Click
