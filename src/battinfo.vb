@@ -5,7 +5,7 @@ Imports System.Text.RegularExpressions
 
 Module battinfo
     Public BatteryName As String
-    Public BatteryManuacturer As String
+    Public BatteryManufacturer As String
     Public BatterySerial As String
     Public BatteryChemistry As String
     Public BatteryCapacity As String
@@ -75,7 +75,7 @@ Module battinfo
 
                 ' Tambahkan data manufacture (asumsi selalu tersedia dalam format ini)
                 Dim manufactureMatch As Match = Regex.Match(content, "<span[^>]*?>MANUFACTURER</span></td><td>([^<]+)", RegexOptions.IgnoreCase)
-                BatteryManuacturer = If(manufactureMatch.Success, manufactureMatch.Groups(1).Value.Trim(), "N/A")
+                BatteryManufacturer = If(manufactureMatch.Success, manufactureMatch.Groups(1).Value.Trim(), "N/A")
 
                 ' Tambahkan data serial number (jika sudah ada, timpa saja)
                 Dim serialMatch As Match = Regex.Match(content, "<span[^>]*?>SERIAL NUMBER</span></td><td>([^<]+)", RegexOptions.IgnoreCase)
@@ -133,9 +133,9 @@ Module battinfo
                             batteryFound = True
                             ' A missing property makes this throw, and the outer catch then blanks the
                             ' percent and power lines.
-                            Dim persenPercent As Integer = Integer.Parse(obj("EstimatedChargeRemaining").ToString())
+                            Dim chargePercent As Integer = Integer.Parse(obj("EstimatedChargeRemaining").ToString())
                             Dim batteryStatus As String = GetBatteryStatusText(obj("BatteryStatus").ToString())
-                            BatteryPersen = FormatLabelValue("Indicator", persenPercent.ToString() & "%")
+                            BatteryPersen = FormatLabelValue("Indicator", chargePercent.ToString() & "%")
                             BatteryPower = FormatLabelValue("Power", batteryStatus)
                         End Using
                     Next
