@@ -95,17 +95,17 @@ Module battinfo
                 Dim fullChargeMatch As Match = Regex.Match(content, "<span[^>]*?>FULL CHARGE CAPACITY</span></td><td>([\d,\.]+)", RegexOptions.IgnoreCase)
 
                 ' Konversi ke angka (tidak menampilkan mAh, cuma buat validasi)
-                Dim designMah As Integer = 0
-                Dim fullMah As Integer = 0
+                Dim designMwh As Integer = 0
+                Dim fullMwh As Integer = 0
 
                 ' Separators are stripped only to test for a positive number, so "45.000" parses
                 ' as 45000. A value that is too large for Integer fails to parse, stays 0, and the
                 ' line is blanked.
-                If designCapacityMatch.Success Then Integer.TryParse(designCapacityMatch.Groups(1).Value.Replace(".", "").Replace(",", "").Trim(), designMah)
-                If fullChargeMatch.Success Then Integer.TryParse(fullChargeMatch.Groups(1).Value.Replace(".", "").Replace(",", "").Trim(), fullMah)
+                If designCapacityMatch.Success Then Integer.TryParse(designCapacityMatch.Groups(1).Value.Replace(".", "").Replace(",", "").Trim(), designMwh)
+                If fullChargeMatch.Success Then Integer.TryParse(fullChargeMatch.Groups(1).Value.Replace(".", "").Replace(",", "").Trim(), fullMwh)
 
                 ' Simpan dalam mWh (hanya tampilan yang diganti)
-                If designMah > 0 Then
+                If designMwh > 0 Then
                     ' The original digits are shown with dots turned into commas, so "45.000"
                     ' appears as "45,000 mWh".
                     BatteryCapacity = FormatLabelValue("Design Capacity", designCapacityMatch.Groups(1).Value.Replace(".", ",") & " mWh")
@@ -113,7 +113,7 @@ Module battinfo
                     BatteryCapacity = "" ' Kosongkan jika nilai tidak valid
                 End If
 
-                If fullMah > 0 Then
+                If fullMwh > 0 Then
                     BatteryFullCharge = FormatLabelValue("Full Charge", fullChargeMatch.Groups(1).Value.Replace(".", ",") & " mWh")
                 Else
                     BatteryFullCharge = "" ' Kosongkan jika nilai tidak valid
@@ -147,8 +147,8 @@ Module battinfo
                     Using searcher As New ManagementObjectSearcher("ROOT\WMI", "SELECT * FROM BatteryStatus"), results As ManagementObjectCollection = searcher.Get
                         For Each obj As ManagementObject In results
                             Using obj
-                                Dim chargeRateMwh As Integer = If(obj("ChargeRate") IsNot Nothing, Convert.ToInt32(obj("ChargeRate")), 0)
-                                Dim dischargeRateMwh As Integer = If(obj("DischargeRate") IsNot Nothing, Convert.ToInt32(obj("DischargeRate")), 0)
+                                Dim chargeRateMw As Integer = If(obj("ChargeRate") IsNot Nothing, Convert.ToInt32(obj("ChargeRate")), 0)
+                                Dim dischargeRateMw As Integer = If(obj("DischargeRate") IsNot Nothing, Convert.ToInt32(obj("DischargeRate")), 0)
                                 Dim isCharging As Boolean = If(obj("Charging") IsNot Nothing, Convert.ToBoolean(obj("Charging")), False)
                                 Dim isDischarging As Boolean = If(obj("Discharging") IsNot Nothing, Convert.ToBoolean(obj("Discharging")), False)
                                 Dim VoltageOut As Integer = If(obj("Voltage") IsNot Nothing, Convert.ToInt32(obj("Voltage")), 11000)
@@ -156,11 +156,11 @@ Module battinfo
                                 ' Charging wins if both flags are set. The inactive rate becomes a bare
                                 ' "-", not a labelled line.
                                 If isCharging Then
-                                    BatteryChargeRate = FormatLabelValue("Charge Rate", chargeRateMwh & " mW")
+                                    BatteryChargeRate = FormatLabelValue("Charge Rate", chargeRateMw & " mW")
                                     BatteryDischargeRate = "-"
                                 ElseIf isDischarging Then
                                     BatteryChargeRate = "-"
-                                    BatteryDischargeRate = FormatLabelValue("Drop Rate", dischargeRateMwh & " mW")
+                                    BatteryDischargeRate = FormatLabelValue("Drop Rate", dischargeRateMw & " mW")
                                 Else
                                     BatteryChargeRate = FormatLabelValue("Charge Rate", "-")
                                     BatteryDischargeRate = FormatLabelValue("Drop Rate", "-")
